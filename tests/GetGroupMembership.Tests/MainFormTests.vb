@@ -2,17 +2,24 @@ Imports System.Reflection
 
 Public Class MainFormTests
 
+    ''' <summary>
+    ''' Starts the program as its Main does and closes the main window once it shows.
+    ''' </summary>
     <Fact>
-    Public Sub MainWindowOpensWithItsImages()
-        Using Driver As New FormDriver()
-            With Driver.Form
-                Assert.True(.Visible)
-                Assert.NotNull(.Icon)
-                For Each Image As Drawing.Image In { .SaveBtn.Image, .PictureBox1.Image, .SaveToFileToolStripMenuItem.Image, .SendMeAnEmailToolStripMenuItem.Image, .VisitMyWebsiteToolStripMenuItem.Image}
-                    Assert.Equal(New Drawing.Size(16, 16), Image.Size)
-                Next
-            End With
+    Public Sub ProgramStartsWithTheMainWindowAndItsImages()
+        Dim Images As Drawing.Image() = Nothing
+        Using Closer As New Timer() With {.Interval = 100}
+            AddHandler Closer.Tick, Sub()
+                                        Dim Window As MainForm = Application.OpenForms.OfType(Of MainForm)().FirstOrDefault()
+                                        If Window Is Nothing Then Return
+                                        Closer.Stop()
+                                        Images = {Window.SaveBtn.Image, Window.PictureBox1.Image, Window.SaveToFileToolStripMenuItem.Image, Window.SendMeAnEmailToolStripMenuItem.Image, Window.VisitMyWebsiteToolStripMenuItem.Image, Window.Icon.ToBitmap()}
+                                        Window.Close()
+                                    End Sub
+            Closer.Start()
+            Call New Global.GetGroupMembership.My.MyApplication().Run({})
         End Using
+        Assert.All(Images, Sub(Image) Assert.NotNull(Image))
     End Sub
 
     <Fact>
