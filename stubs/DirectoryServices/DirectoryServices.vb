@@ -10,9 +10,17 @@ Namespace System.DirectoryServices
         ' ADSI reads these as Byte() from the schema; all other attributes come back as String here.
         Private ReadOnly BinaryAttributes As String() = {"objectSid"}
 
+        Private Connection As LdapConnection
+
+        ''' <summary>
+        ''' One connection serves the whole process, as ADSI keeps its bound connection. It is never
+        ''' disconnected: the client's Disconnect aborts its reader thread, which can crash Mono.
+        ''' </summary>
         Friend Function Connect() As LdapConnection
-            Dim Connection As New LdapConnection()
-            Connection.Connect(If(Environment.GetEnvironmentVariable("LDAP_HOST"), "localhost"), CInt(If(Environment.GetEnvironmentVariable("LDAP_PORT"), "10389")))
+            If Connection Is Nothing OrElse Not Connection.Connected Then
+                Connection = New LdapConnection()
+                Connection.Connect(If(Environment.GetEnvironmentVariable("LDAP_HOST"), "localhost"), CInt(If(Environment.GetEnvironmentVariable("LDAP_PORT"), "10389")))
+            End If
             Return Connection
         End Function
 
@@ -20,12 +28,7 @@ Namespace System.DirectoryServices
         ''' The naming context the server's root DSE names; a serverless bind starts there.
         ''' </summary>
         Friend Function NamingContext() As String
-            Dim Connection As LdapConnection = Connect()
-            Try
-                Return Connection.Read("", {"namingContexts"}).getAttribute("namingContexts").StringValueArray(0)
-            Finally
-                Connection.Disconnect()
-            End Try
+            Return Connect().Read("", {"namingContexts"}).getAttribute("namingContexts").StringValueArray(0)
         End Function
 
         Friend Function Values(ByVal Attribute As LdapAttribute) As Object()
@@ -56,12 +59,7 @@ Namespace System.DirectoryServices
 
         Public ReadOnly Property Properties() As PropertyCollection
             Get
-                Dim Connection As LdapConnection = LdapServer.Connect()
-                Try
-                    Return New PropertyCollection(Connection.Read(DistinguishedName))
-                Finally
-                    Connection.Disconnect()
-                End Try
+                Return New PropertyCollection(LdapServer.Connect().Read(DistinguishedName))
             End Get
         End Property
 
@@ -93,14 +91,9 @@ Namespace System.DirectoryServices
                 ReDim Attributes(PropertiesToLoad.Count - 1)
                 PropertiesToLoad.CopyTo(Attributes, 0)
             End If
-            Dim Connection As LdapConnection = LdapServer.Connect()
-            Try
-                Dim Results As LdapSearchResults = Connection.Search(SearchRoot.DistinguishedName, LdapConnection.SCOPE_SUB, Filter, Attributes, False)
-                If Results.hasMore() Then Return New SearchResult(Results.next())
-                Return Nothing
-            Finally
-                Connection.Disconnect()
-            End Try
+            Dim Results As LdapSearchResults = LdapServer.Connect().Search(SearchRoot.DistinguishedName, LdapConnection.SCOPE_SUB, Filter, Attributes, False)
+            If Results.hasMore() Then Return New SearchResult(Results.next())
+            Return Nothing
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
