@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' The forms share one display and Application.OpenForms, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
