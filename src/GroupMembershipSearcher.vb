@@ -140,18 +140,18 @@ Public Class GroupMembershipSearcher
                 ' there, which is then used as an LDAP search filter
 
                 Dim SearchResult As SearchResult = Nothing, DomainSID As New SecurityIdentifier(DomainEntry.Properties("objectSid").Value, 0), _
-                    SearchFilter As New SecurityIdentifier(DomainSID.ToString() & "-" & CStr(User.Properties("primaryGroupID")(0))), _
-                    GuidStr As StringBuilder = New StringBuilder(), GuidBytes(SearchFilter.BinaryLength - 1) As Byte
+                    PrimaryGroupSID As New SecurityIdentifier(DomainSID.ToString() & "-" & CStr(User.Properties("primaryGroupID")(0))), _
+                    SIDStr As StringBuilder = New StringBuilder(), SIDBytes(PrimaryGroupSID.BinaryLength - 1) As Byte
 
-                SearchFilter.GetBinaryForm(GuidBytes, 0)
+                PrimaryGroupSID.GetBinaryForm(SIDBytes, 0)
 
-                For x = 0 To GuidBytes.Length - 1
+                For x = 0 To SIDBytes.Length - 1
                     ' A binary attribute is matched in a filter as one "\XX" per byte. Hex drops
                     ' the leading zero, so a byte of 5 becomes "5" and is padded to "\05".
-                    GuidStr.Append("\" & Hex(GuidBytes(x)).PadLeft(2, "0"c))
+                    SIDStr.Append("\" & Hex(SIDBytes(x)).PadLeft(2, "0"c))
                 Next
 
-                SearcherObject.Filter = "(objectSid=" & GuidStr.ToString() & ")"
+                SearcherObject.Filter = "(objectSid=" & SIDStr.ToString() & ")"
                 SearchResult = SearcherObject.FindOne()
 
                 If Not SearchResult Is Nothing Then
